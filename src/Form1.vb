@@ -351,7 +351,7 @@ Public Class Form1
                         End If
                     End If
                 End If
-                If Len(sLine) > 8 Then
+                If Len(sLine) > 7 Then
                     If sLine.Substring(0, 8) = "Subject:" Then
                         If sLine = "Subject:" Then
                             sSubject = ""
