@@ -1,0 +1,16 @@
+Public Class HelpTests
+
+    <Fact>
+    Public Sub AboutShowsTheVersionDescriptionAndRegistration()
+        Using app As New App
+            app.FirstRun()
+            app.Start()
+            app.Help("About")
+            app.WaitFor("About Eudora To Files")
+            app.WaitFor("Version 1.2")
+            app.WaitFor("Export Eudora Mail Boxes To Text Files")
+            app.WaitFor("EF-XXXXX (Pat Morgan)")
+            Assert.Empty(app.Find("WARNING"))
+        End Using
+    End Sub
+End Class
