@@ -69,7 +69,7 @@ Public Class Register
             Dim sRegArray() As String = ParseLine(sTemp, "`")
             ' Option Strict Off lets the date field be assigned from text.
             dtFirstRunDate = sRegArray(0)
-            sProgName = sRegArray(1)
+            sProgramName = sRegArray(1)
             sVersion = sRegArray(2)
             sCustomerName = sRegArray(3)
             sLicenseNumber = sRegArray(4)
