@@ -64,14 +64,14 @@ Public Class App
         Assert.True(Proc.WaitForExit(30000), "the program did not end")
     End Sub
 
-    ''' <summary>The ids of the program's visible windows and controls whose text is sText.</summary>
-    Public Function Find(ByVal sText As String) As String()
-        Return Xdotool("search --onlyvisible --pid " & Proc.Id & " --name ""^" & Regex.Replace(sText, "[][.()*+?{}|^$\\]", "\$0") & "$""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+    ''' <summary>The ids of the visible windows and controls whose text is sText: the program's, or any program's.</summary>
+    Public Function Find(ByVal sText As String, Optional ByVal bAnyProgram As Boolean = False) As String()
+        Return Xdotool("search --onlyvisible " & If(bAnyProgram, "", "--pid " & Proc.Id) & " --name ""^" & Regex.Replace(sText, "[][.()*+?{}|^$\\]", "\$0") & "$""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
-    Public Function WaitFor(ByVal sText As String) As String
+    Public Function WaitFor(ByVal sText As String, Optional ByVal bAnyProgram As Boolean = False) As String
         For i As Integer = 1 To 150
-            Dim ids() As String = Find(sText)
+            Dim ids() As String = Find(sText, bAnyProgram)
             If ids.Length > 0 Then Return ids(0)
             Assert.False(Proc.HasExited, "the program ended before showing """ & sText & """")
             Threading.Thread.Sleep(200)
