@@ -12,24 +12,16 @@ Public Class RegisterTests
     End Sub
 
     <Fact>
-    Public Sub AnEmptyIdIsMissingAndSavesNothing()
+    Public Sub AnEmptyIdOrOneThatIsNoRegistrationIdIsRefusedAndNothingIsSaved()
         Using app As New App
             OpenRegister(app)
             Dim sRegLine As String = File.ReadAllText(app.RegFile)
+            ' Empty: "Missing Registration ID".
             app.Click("Register")
             app.WaitFor("ERROR")
             app.Click("OK")
-            app.Help("About")
-            app.WaitFor("Unregistered")
-            Assert.Equal(sRegLine, File.ReadAllText(app.RegFile))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub AnIdThatIsNoRegistrationIdIsInvalid()
-        Using app As New App
-            OpenRegister(app)
-            Dim sRegLine As String = File.ReadAllText(app.RegFile)
+            ' Not a registration ID: Decrypt's error, then "Invalid registration ID".
+            app.Help("Register")
             app.Click("Evaluation days remain: 30", 100, 250)
             App.Xdotool("type not-an-id")
             app.Click("Register")
