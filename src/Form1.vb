@@ -18,7 +18,7 @@ Public Class Form1
         sApplicationName = Process.GetCurrentProcess.MainModule.ModuleName
         sProcessName = System.IO.Path.GetFileNameWithoutExtension(sApplicationName)
         If Process.GetProcessesByName(sProcessName).Length > 1 Then
-            Application.Exit()
+            End
         End If
     End Sub
 
@@ -28,6 +28,10 @@ Public Class Form1
     ''' sF holds the full paths of the mailboxes to export. It is rebuilt by each scan.
     ''' </summary>
     Dim sF As New ArrayList
+    ''' <summary>
+    ''' hshFileNames holds the names written by this export, so a message never overwrites another.
+    ''' </summary>
+    Dim hshFileNames As New Hashtable(StringComparer.OrdinalIgnoreCase)
     Dim lNumEmailFiles As Long
     Dim bGetSubFolder As Byte
     Dim bLoading As Boolean
@@ -255,12 +259,22 @@ Public Class Form1
         ' Relies on the label ending with a separator, which the folder pickers and the
         ' command-line branch append.
         sFileName = lblOutputFolder.Text & sStripInvalidChars(sFN)
+        ' A name already written gets a number before ".txt".
+        Dim iDup As Integer
+        Do While hshFileNames.ContainsKey(sFileName)
+            iDup = iDup + 1
+            sFileName = lblOutputFolder.Text & sStripInvalidChars(sFN.Insert(sFN.Length - 4, "-" & iDup))
+        Loop
+        hshFileNames(sFileName) = True
         Dim objStreamWriter As StreamWriter
         objStreamWriter = File.CreateText(sFileName)
         objStreamWriter.WriteLine(sEMail)
         objStreamWriter.Close()
-        ' Cleared so the next message starts with empty text.
+        ' Cleared so the next message starts with empty text and headers.
         sEMail = ""
+        sSubject = ""
+        sFrom = ""
+        sTo = ""
     End Sub
 
     Private Sub ReadFile(ByVal sFileName As String, ByVal lMbx As Long)
@@ -336,7 +350,7 @@ Public Class Form1
                                     If Not sLine Is Nothing Then
                                         sLine = obj.ReadLine
                                         sEMail = sEMail & sLine & vbCrLf
-                                        Do While sLine = ""
+                                        Do While sLine = "" And Not sLine Is Nothing
                                             sLine = obj.ReadLine
                                             sEMail = sEMail & sLine & vbCrLf
                                             lLn = lLn + 1
@@ -347,7 +361,7 @@ Public Class Form1
                                 Else
                                     Exit Do
                                 End If
-                            Loop Until sFrom <> "" ' in case of wrapped long address
+                            Loop Until sFrom <> "" Or sLine Is Nothing ' in case of wrapped long address
                         End If
                     End If
                 End If
@@ -379,7 +393,7 @@ Public Class Form1
                                 If (iAt <> -1) And (iEnd <> -1) Then
                                     sTo = sLine.Substring(iAt + 1, iEnd - iAt - 1)
                                 End If
-                                If sTo.IndexOf("@") <> 0 Then
+                                If sTo.IndexOf("@") = -1 Then
                                     sTo = sLine.Substring(4)
                                 End If
 
@@ -394,7 +408,7 @@ Public Class Form1
                                 Else
                                     Exit Do
                                 End If
-                            Loop Until sTo <> "" ' in case of wrapped long address
+                            Loop Until sTo <> "" Or sLine Is Nothing ' in case of wrapped long address
                             ' After the first To: line, header capture stops. From:, Subject: and
                             ' To: lines later in the body then leave the file name alone until the
                             ' next separator.
@@ -495,8 +509,9 @@ Public Class Form1
     End Sub
 
     Private Sub ProcessMailBoxes()
-        ' The file counter restarts on every export run.
+        ' The file counter and the names written restart on every export run.
         lNumEmailFiles = 0
+        hshFileNames.Clear()
         If sF.Count = 0 Then
             MessageBox.Show("No mailbox to process.", "WARNING")
             Exit Sub
@@ -574,20 +589,20 @@ Public Class Form1
             If bFF Then
                 AddFiles(sSpec, iFonM, lDirCount)
             End If
-            Try
-                For i = 0 To iFonD.GetUpperBound(0)
+            For i = 0 To iFonD.GetUpperBound(0)
+                Try
                     'Get all files of the above specified file types, of the current subdirectory, 
                     iFonM = Directory.GetFiles(iFonD(i))
                     AddFiles(sSpec, iFonM, lDirCount)
                     GetAllFilesInSubFolders(iFonD(i), sSpec, False)  'recursively repeat the same for each subdirectory under original Dir.
-                Next
-            Catch ex As Exception 'trap folders that are not accessible, ie, user lacks permissions to access folder
-                ' Errors whose message ends with "is denied." are passed over silently. All others
-                ' are shown.
-                If Not ex.Message.ToLower.EndsWith("is denied.") Then
-                    MessageBox.Show(ex.Message, "ERROR (GetAllFilesInSubFolders)", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                End If
-            End Try  'simply bypass that folder w/o giving error msg, then go on to the next one down the line
+                Catch ex As Exception 'trap folders that are not accessible, ie, user lacks permissions to access folder
+                    ' Errors whose message ends with "is denied." are passed over silently. All others
+                    ' are shown.
+                    If Not ex.Message.ToLower.EndsWith("is denied.") Then
+                        MessageBox.Show(ex.Message, "ERROR (GetAllFilesInSubFolders)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    End If
+                End Try  'simply bypass that folder w/o giving error msg, then go on to the next one down the line
+            Next
         Else 'if not, just add files in root folder that matches the file types
             AddFiles(sSpec, iFonM, lDirCount)
         End If

@@ -1,20 +1,24 @@
 Public Class ExportTests
 
     ''' <summary>
-    ''' Two mailboxes in Eudora's order: a message with a bare "Subject:" line after one with a
-    ''' subject, and one whose From: address wraps onto the next line.
+    ''' Two mailboxes in Eudora's order: two messages alike but for the time and a message with a
+    ''' bare "Subject:" line, then one whose From: address wraps onto the next line and one whose
+    ''' From: line has no address and only blank lines after it.
     ''' </summary>
     Private Shared Function MakeMailboxes(ByVal app As App) As String
         Dim sFolder As String = Path.Combine(app.Home, "Mail") & "/"
         Directory.CreateDirectory(sFolder)
         File.WriteAllText(sFolder & "In.mbx",
             "From ???@??? Wed Mar 02 10:11:12 2005" & vbCrLf & "From: Alice Smith <alice@example.com>" & vbCrLf &
-            "Subject: Lunch plans" & vbCrLf & "To: bob@example.com" & vbCrLf & vbCrLf & "Noon at the usual place?" & vbCrLf &
+            "Subject: Lunch plans" & vbCrLf & "To: Bob Jones <bob@example.com>" & vbCrLf & vbCrLf & "Noon at the usual place?" & vbCrLf &
+            "From ???@??? Wed Mar 02 12:00:00 2005" & vbCrLf & "From: Alice Smith <alice@example.com>" & vbCrLf &
+            "Subject: Lunch plans" & vbCrLf & "To: bob@example.com" & vbCrLf & vbCrLf & "Dessert too?" & vbCrLf &
             "From ???@??? Thu Mar 03 08:00:00 2005" & vbCrLf & "From: carol@example.com" & vbCrLf &
             "Subject:" & vbCrLf & "To: bob@example.com" & vbCrLf & vbCrLf & "No subject here." & vbCrLf)
         File.WriteAllText(sFolder & "Out.mbx",
             "From ???@??? Fri Apr 01 09:30:00 2005" & vbCrLf & "From: A very long display name that wraps" & vbCrLf &
-            "  <dave@example.com>" & vbCrLf & "Subject: Report" & vbCrLf & "To: erin@example.com" & vbCrLf & vbCrLf & "See attached." & vbCrLf)
+            "  <dave@example.com>" & vbCrLf & "Subject: Report" & vbCrLf & "To: erin@example.com" & vbCrLf & vbCrLf & "See attached." & vbCrLf &
+            "From ???@??? Sat Apr 02 07:00:00 2005" & vbCrLf & "From: Mail Delivery System" & vbCrLf & vbCrLf & vbCrLf)
         Return sFolder
     End Function
 
@@ -28,13 +32,17 @@ Public Class ExportTests
     ''' <summary>One file a message, named yyyyMMdd-from-subject-to.txt, holding that message.</summary>
     Private Shared Sub AssertExported(ByVal sOutputFolder As String)
         Assert.Equal({"20050302-alice@example.com-Lunch plans-bob@example.com.txt",
+                      "20050302-alice@example.com-Lunch plans-bob@example.com-1.txt",
                       "20050303-carol@example.com-bob@example.com.txt",
-                      "20050401-dave@example.com-Report-erin@example.com.txt"},
+                      "20050401-dave@example.com-Report-erin@example.com.txt",
+                      "20050402--.txt"},
                      Directory.GetFiles(sOutputFolder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
         Dim sText As String = File.ReadAllText(sOutputFolder & "20050303-carol@example.com-bob@example.com.txt")
         Assert.StartsWith("From ???@??? Thu Mar 03 08:00:00 2005", sText)
         Assert.Contains("No subject here.", sText)
         Assert.DoesNotContain("Lunch", sText)
+        Assert.Contains("Noon", File.ReadAllText(sOutputFolder & "20050302-alice@example.com-Lunch plans-bob@example.com.txt"))
+        Assert.Contains("Dessert", File.ReadAllText(sOutputFolder & "20050302-alice@example.com-Lunch plans-bob@example.com-1.txt"))
         Assert.Contains("<dave@example.com>", File.ReadAllText(sOutputFolder & "20050401-dave@example.com-Report-erin@example.com.txt"))
     End Sub
 
@@ -63,7 +71,7 @@ Public Class ExportTests
             app.Click("Begin Export")
             app.WaitFor("WARNING")
             app.Click("OK")
-            app.WaitFor("3 e-mail files created")
+            app.WaitFor("5 e-mail files created")
             AssertExported(sOutputFolder)
         End Using
     End Sub
