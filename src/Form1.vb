@@ -531,7 +531,7 @@ Public Class Form1
         End
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOPF.Click
+    Private Sub btnOPF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOPF.Click
 
         Dim result As Windows.Forms.DialogResult
         FolderBrowserDialog1.SelectedPath = hshAppSettings.Item("Main_OutputFolder")
@@ -548,7 +548,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMBFolder.Click
+    Private Sub btnMBFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMBFolder.Click
         Dim result As Windows.Forms.DialogResult
         FolderBrowserDialog1.SelectedPath = hshAppSettings.Item("Main_MailBoxesFolder")
         result = FolderBrowserDialog1.ShowDialog()

@@ -84,7 +84,7 @@ Public Class Register
 
     End Sub
 
-    Private Sub btnHowTo_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHowTo.Click
+    Private Sub btnHowTo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHowTo.Click
         Dim sInstruct As String
         sInstruct = "The registered version can be purchased from:" & vbCrLf & sProductURL & _
         vbCrLf & vbCrLf & _
