@@ -53,7 +53,7 @@ Public Class Form1
     Dim bCancelflag As Boolean
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim sM As Integer
+        Dim iAnswer As Integer
         ' Paths such as the help file are built by plain concatenation onto sAppPath, so it must
         ' end with a separator.
         If Not modGeneral.sAppPath.EndsWith(Path.DirectorySeparatorChar.ToString) Then
@@ -89,8 +89,8 @@ Public Class Form1
         bLoading = False
 
         If Directory.Exists(lblOutputFolder.Text) = False Then
-            sM = MessageBox.Show(lblOutputFolder.Text & " does not exist!" & vbCrLf & "Please select an output folder.", "WARNING", MessageBoxButtons.OKCancel)
-            If sM = DialogResult.Cancel Then
+            iAnswer = MessageBox.Show(lblOutputFolder.Text & " does not exist!" & vbCrLf & "Please select an output folder.", "WARNING", MessageBoxButtons.OKCancel)
+            If iAnswer = DialogResult.Cancel Then
                 End
             End If
         End If
@@ -284,10 +284,10 @@ Public Class Form1
         Dim bB4T As Boolean, sSt As String
 
         If Not File.Exists(sFileName) Then
-            Dim sM As Integer
-            sM = MessageBox.Show("""" & sFileName & """" & " does not exist!", "ERROR", MessageBoxButtons.OKCancel)
+            Dim iAnswer As Integer
+            iAnswer = MessageBox.Show("""" & sFileName & """" & " does not exist!", "ERROR", MessageBoxButtons.OKCancel)
             ' Cancel ends the whole program. OK just skips this file.
-            If sM = DialogResult.Cancel Then
+            If iAnswer = DialogResult.Cancel Then
                 End
                 Exit Sub
             End If
@@ -430,12 +430,12 @@ Public Class Form1
     End Sub
 
     Private Function sGetDate(ByVal sT As String) As String
-        Dim sM As Integer
+        Dim iAnswer As Integer
         ' A missing first line leaves the result Nothing. Cancel ends the program; OK carries on
         ' with no date.
         If sT = Nothing Then
-            sM = MessageBox.Show("Unexpected Error", "ERROR", MessageBoxButtons.OKCancel)
-            If sM = DialogResult.Cancel Then
+            iAnswer = MessageBox.Show("Unexpected Error", "ERROR", MessageBoxButtons.OKCancel)
+            If iAnswer = DialogResult.Cancel Then
                 End
             End If
         Else
@@ -578,23 +578,23 @@ Public Class Form1
             Exit Sub
         End If
         'if include sub folders is checked
-        Dim iFonD() As String
-        Dim iFonM() As String
-        iFonD = Directory.GetDirectories(sourceDir)
-        iFonM = Directory.GetFiles(sourceDir)
+        Dim sSubFolders() As String
+        Dim sFiles() As String
+        sSubFolders = Directory.GetDirectories(sourceDir)
+        sFiles = Directory.GetFiles(sourceDir)
         Dim lDirCount As Long
         ' The checkbox is read on every call, so recursion follows its current state.
         If CheckBox1.CheckState = CheckState.Checked Then
             ' bFF is True only on the outer call, so the root folder's files are added once.
             If bFF Then
-                AddFiles(sSpec, iFonM, lDirCount)
+                AddFiles(sSpec, sFiles, lDirCount)
             End If
-            For i = 0 To iFonD.GetUpperBound(0)
+            For i = 0 To sSubFolders.GetUpperBound(0)
                 Try
                     'Get all files of the above specified file types, of the current subdirectory, 
-                    iFonM = Directory.GetFiles(iFonD(i))
-                    AddFiles(sSpec, iFonM, lDirCount)
-                    GetAllFilesInSubFolders(iFonD(i), sSpec, False)  'recursively repeat the same for each subdirectory under original Dir.
+                    sFiles = Directory.GetFiles(sSubFolders(i))
+                    AddFiles(sSpec, sFiles, lDirCount)
+                    GetAllFilesInSubFolders(sSubFolders(i), sSpec, False)  'recursively repeat the same for each subdirectory under original Dir.
                 Catch ex As Exception 'trap folders that are not accessible, ie, user lacks permissions to access folder
                     ' Errors whose message ends with "is denied." are passed over silently. All others
                     ' are shown.
@@ -604,7 +604,7 @@ Public Class Form1
                 End Try  'simply bypass that folder w/o giving error msg, then go on to the next one down the line
             Next
         Else 'if not, just add files in root folder that matches the file types
-            AddFiles(sSpec, iFonM, lDirCount)
+            AddFiles(sSpec, sFiles, lDirCount)
         End If
     End Sub
 
