@@ -4,27 +4,27 @@ Option Explicit On
 ''' Keeps a file name and the line count of a text file, exposed as string properties.
 ''' </summary>
 Public Class File_IO
-    Private sFile1 As String
+    Private sFile As String
     Private lNumLines As Long
     Private sL1, sL2 As String
     Private s1, s2 As String
 
-    Private Function BF(ByVal sFN As String) As String
+    Private Function SetFileName(ByVal sFN As String) As String
         Dim sNow As String
         sNow = Format(Today, "yyyyMMdd")
-        sFile1 = sFN
+        sFile = sFN
     End Function
 
     Public Property File_Name() As String
         Get
-            File_Name = sFile1
+            File_Name = sFile
         End Get
         Set(ByVal Value As String)
-            BF(Value)
+            SetFileName(Value)
         End Set
     End Property
 
-    Private Function NL(ByVal sFN As String) As String
+    Private Function SetNumLines(ByVal sFN As String) As String
         lNumLines = lCountLinesInTextFile(sFN)
     End Function
 
@@ -37,7 +37,7 @@ Public Class File_IO
             Num_Recs = Format(lNumLines, "#,###")
         End Get
         Set(ByVal Value As String)
-            NL(Value)
+            SetNumLines(Value)
         End Set
     End Property
 
