@@ -10,8 +10,6 @@ Public Class File_IO
     Private s1, s2 As String
 
     Private Function SetFileName(ByVal sFN As String) As String
-        Dim sNow As String
-        sNow = Format(Today, "yyyyMMdd")
         sFile = sFN
     End Function
 
