@@ -612,11 +612,11 @@ Public Class Form1
         'retrieve files of the specific extensions and add to the mailbox list.
         For lNumFiles = 0 To sFiles.GetUpperBound(0)
             If sSpec = "*" Then
-                sF.Add(sFiles(lNumFiles).ToString())
+                sF.Add(sFiles(lNumFiles))
             Else
                 ' A case-insensitive suffix match. With "mbx", both "In.MBX" and "Xmbx" match.
-                If Strings.Right(sFiles(lNumFiles).ToString(), Len(sSpec)).ToUpper = sSpec.ToUpper Then
-                    sF.Add(sFiles(lNumFiles).ToString())
+                If Strings.Right(sFiles(lNumFiles), Len(sSpec)).ToUpper = sSpec.ToUpper Then
+                    sF.Add(sFiles(lNumFiles))
                 End If
             End If
         Next
